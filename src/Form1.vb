@@ -109,11 +109,11 @@ Public Class Form1
         Dim versionnum As String
         Try
             wc = New WebClient()
-            versionnum = wc.DownloadString("http://updates.example/download/xav.txt")
+            versionnum = wc.DownloadString(My.Settings.updateserver + "xav.txt")
             If Application.ProductVersion <> versionnum Then
                 Dim qresult = MsgBox("There is a new Telvevik Adblocker update! Do you wish to update?", MsgBoxStyle.YesNo, "New program update!")
                 If qresult = MsgBoxResult.Yes Then
-                    webb.DownloadFileAsync(New Uri("http://updates.example/download/telvevik-adblocker-setup.exe"), Application.StartupPath + "\Adblockerupdate.exe")
+                    webb.DownloadFileAsync(New Uri(My.Settings.updateserver + "telvevik-adblocker-setup.exe"), Application.StartupPath + "\Adblockerupdate.exe")
                     Exit Sub
                 End If
             End If
@@ -128,10 +128,10 @@ Public Class Form1
             Dim wcn As WebClient
             Dim versionnumn As String
             wcn = New WebClient()
-            versionnumn = wcn.DownloadString("https://lists.example/adv.txt")
+            versionnumn = wcn.DownloadString(My.Settings.listserver + "adv.txt")
             If My.Settings.db <> versionnumn Then
                 My.Settings.db = versionnumn
-                webd.DownloadFileAsync(New Uri("https://lists.example/addatabase.txt"), Application.StartupPath + "\adlist2.db")
+                webd.DownloadFileAsync(New Uri(My.Settings.listserver + "addatabase.txt"), Application.StartupPath + "\adlist2.db")
             End If
 
 
@@ -158,12 +158,12 @@ Public Class Form1
             Dim wc As WebClient
             Dim versionnum As String
             wc = New WebClient()
-            versionnum = wc.DownloadString("http://updates.example/download/xav.txt")
+            versionnum = wc.DownloadString(My.Settings.updateserver + "xav.txt")
             If Application.ProductVersion = versionnum Then
             Else
                 Dim qresult = MsgBox("There is a new Telvevik Adblocker update! Do you wish to update?", MsgBoxStyle.YesNo, "New program update!")
                 If qresult = MsgBoxResult.Yes Then
-                    webb.DownloadFileAsync(New Uri("http://updates.example/download/telvevik-adblocker-setup.exe"), Application.StartupPath + "\Adblockerupdate.exe")
+                    webb.DownloadFileAsync(New Uri(My.Settings.updateserver + "telvevik-adblocker-setup.exe"), Application.StartupPath + "\Adblockerupdate.exe")
                     Exit Sub
                 End If
             End If
@@ -178,12 +178,12 @@ Public Class Form1
             Dim wcn As WebClient
             Dim versionnumn As String
             wcn = New WebClient()
-            versionnumn = wcn.DownloadString("https://lists.example/adv.txt")
+            versionnumn = wcn.DownloadString(My.Settings.listserver + "adv.txt")
             If My.Settings.db = versionnumn Then
                 MsgBox("Telvevik Adblocker is updated!", MsgBoxStyle.Information)
             Else
                 My.Settings.db = versionnumn
-                webc.DownloadFileAsync(New Uri("https://lists.example/addatabase.txt"), Application.StartupPath + "\adlist2.db")
+                webc.DownloadFileAsync(New Uri(My.Settings.listserver + "addatabase.txt"), Application.StartupPath + "\adlist2.db")
             End If
 
 
