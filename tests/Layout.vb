@@ -4,8 +4,8 @@ Imports System.Threading
 
 ' What each test lays out and takes away again: a working folder holding the hosts stand-in (the code's
 ' C:\Windows\System32\drivers\etc\hosts under MONO_IOMAP=all), adlist.db in Application.StartupPath, a folder
-' served on 127.0.0.1 as the update and list servers, and the settings. Run runs the test on a UI thread of its
-' own and answers each message box the way Reply says, noting its text in Messages.
+' served on 127.0.0.1 as the update and list servers, and the settings. Run runs the test on the tests' UI thread
+' and answers each message box the way Reply says, noting its text in Messages.
 Public Class Layout
     Implements IDisposable
 
