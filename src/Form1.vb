@@ -42,6 +42,10 @@ Public Class Form1
     End Sub
 
     Private Sub webb_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles webb.DownloadFileCompleted
+        If e.Error IsNot Nothing OrElse e.Cancelled Then
+            MsgBox("Error! Please check your internet connection!", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         Process.Start(Application.StartupPath + "\Adblockerupdate.exe")
         My.Settings.Save()
         Application.Exit()
@@ -49,18 +53,27 @@ Public Class Form1
 
 
     Private Sub webc_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles webc.DownloadFileCompleted
-        MsgBox("Telvevik Adblocker's database has been updated!", MsgBoxStyle.Information)
+        If e.Error IsNot Nothing OrElse e.Cancelled Then
+            My.Settings.db = ""
+            MsgBox("Error! Please check your internet connection!", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         Try
             System.IO.File.Copy(Application.StartupPath + "\adlist2.db", Application.StartupPath + "\adlist.db", True)
             System.IO.File.Delete(Application.StartupPath + "\adlist2.db")
             If Button7.Text = "Enabled" Then
                 System.IO.File.Copy(Application.StartupPath + "\adlist.db", "C:\Windows\System32\drivers\etc\hosts", True)
             End If
+            MsgBox("Telvevik Adblocker's database has been updated!", MsgBoxStyle.Information)
         Catch ex As Exception
 
         End Try
     End Sub
     Private Sub webd_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles webd.DownloadFileCompleted
+        If e.Error IsNot Nothing OrElse e.Cancelled Then
+            My.Settings.db = ""
+            Exit Sub
+        End If
         Try
             System.IO.File.Copy(Application.StartupPath + "\adlist2.db", Application.StartupPath + "\adlist.db", True)
             System.IO.File.Delete(Application.StartupPath + "\adlist2.db")
@@ -189,7 +202,7 @@ Public Class Form1
 
         Catch ex As Exception
             s.Text = My.Settings.db
-
+            MsgBox("Error! Please check your internet connection!", MsgBoxStyle.Exclamation)
         End Try
 
     End Sub

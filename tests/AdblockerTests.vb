@@ -106,6 +106,14 @@ Public Class AdblockerTests
     <Fact>
     Public Sub YesDownloadsAndStartsTheSetup()
         layout.Serve("download/xav.txt", "1.0.0.1")
+        layout.Reply = "Yes"
+        layout.Run(Sub()
+                       Dim form = Loaded()
+                       layout.Reply = "OK"
+                       Layout.PumpUntil(Function() layout.Messages.Count = 2)
+                       Assert.True(form.Visible)
+                   End Sub)
+        Assert.Equal("Error! Please check your internet connection!", layout.Messages.Last())
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "telvevik-adblocker-setup.exe"), layout.ServedFile("download/telvevik-adblocker-setup.exe"))
         layout.Reply = "Yes"
         adblocker.My.Settings.db = "before the setup"
