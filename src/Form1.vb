@@ -3,9 +3,9 @@ Imports System.Drawing
 Imports System.Net
 Imports System.IO
 Public Class Form1
-    Dim WithEvents webc As New WebClient
-    Dim WithEvents webb As New WebClient
-    Dim WithEvents webd As New WebClient
+    Dim WithEvents checkListDownload As New WebClient
+    Dim WithEvents setupDownload As New WebClient
+    Dim WithEvents startListDownload As New WebClient
 
     Dim drag As Boolean
     Dim mousex As Integer
@@ -41,7 +41,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub webb_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles webb.DownloadFileCompleted
+    Private Sub setupDownload_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles setupDownload.DownloadFileCompleted
         If e.Error IsNot Nothing OrElse e.Cancelled Then
             MsgBox("Error! Please check your internet connection!", MsgBoxStyle.Exclamation)
             Exit Sub
@@ -52,7 +52,7 @@ Public Class Form1
     End Sub
 
 
-    Private Sub webc_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles webc.DownloadFileCompleted
+    Private Sub checkListDownload_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles checkListDownload.DownloadFileCompleted
         If e.Error IsNot Nothing OrElse e.Cancelled Then
             My.Settings.db = ""
             MsgBox("Error! Please check your internet connection!", MsgBoxStyle.Exclamation)
@@ -69,7 +69,7 @@ Public Class Form1
 
         End Try
     End Sub
-    Private Sub webd_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles webd.DownloadFileCompleted
+    Private Sub startListDownload_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles startListDownload.DownloadFileCompleted
         If e.Error IsNot Nothing OrElse e.Cancelled Then
             My.Settings.db = ""
             Exit Sub
@@ -126,7 +126,7 @@ Public Class Form1
             If Application.ProductVersion <> versionnum Then
                 Dim qresult = MsgBox("There is a new Telvevik Adblocker update! Do you wish to update?", MsgBoxStyle.YesNo, "New program update!")
                 If qresult = MsgBoxResult.Yes Then
-                    webb.DownloadFileAsync(New Uri(My.Settings.updateserver + "telvevik-adblocker-setup.exe"), Application.StartupPath + "\Adblockerupdate.exe")
+                    setupDownload.DownloadFileAsync(New Uri(My.Settings.updateserver + "telvevik-adblocker-setup.exe"), Application.StartupPath + "\Adblockerupdate.exe")
                     Exit Sub
                 End If
             End If
@@ -144,7 +144,7 @@ Public Class Form1
             versionnumn = wcn.DownloadString(My.Settings.listserver + "adv.txt")
             If My.Settings.db <> versionnumn Then
                 My.Settings.db = versionnumn
-                webd.DownloadFileAsync(New Uri(My.Settings.listserver + "addatabase.txt"), Application.StartupPath + "\adlist2.db")
+                startListDownload.DownloadFileAsync(New Uri(My.Settings.listserver + "addatabase.txt"), Application.StartupPath + "\adlist2.db")
             End If
 
 
@@ -176,7 +176,7 @@ Public Class Form1
             Else
                 Dim qresult = MsgBox("There is a new Telvevik Adblocker update! Do you wish to update?", MsgBoxStyle.YesNo, "New program update!")
                 If qresult = MsgBoxResult.Yes Then
-                    webb.DownloadFileAsync(New Uri(My.Settings.updateserver + "telvevik-adblocker-setup.exe"), Application.StartupPath + "\Adblockerupdate.exe")
+                    setupDownload.DownloadFileAsync(New Uri(My.Settings.updateserver + "telvevik-adblocker-setup.exe"), Application.StartupPath + "\Adblockerupdate.exe")
                     Exit Sub
                 End If
             End If
@@ -196,7 +196,7 @@ Public Class Form1
                 MsgBox("Telvevik Adblocker is updated!", MsgBoxStyle.Information)
             Else
                 My.Settings.db = versionnumn
-                webc.DownloadFileAsync(New Uri(My.Settings.listserver + "addatabase.txt"), Application.StartupPath + "\adlist2.db")
+                checkListDownload.DownloadFileAsync(New Uri(My.Settings.listserver + "addatabase.txt"), Application.StartupPath + "\adlist2.db")
             End If
 
 
