@@ -134,9 +134,6 @@ Public Class Form1
             MsgBox("Error! Please check your internet connection!", MsgBoxStyle.Exclamation)
         End Try
 
-        Dim s As New Label
-        s.Text = My.Settings.db
-
         Try
             Dim wcn As WebClient
             Dim versionnumn As String
@@ -149,7 +146,6 @@ Public Class Form1
 
 
         Catch ex As Exception
-            s.Text = My.Settings.db
 
         End Try
 
@@ -184,9 +180,6 @@ Public Class Form1
             MsgBox("Error! Please check your internet connection!", MsgBoxStyle.Exclamation)
         End Try
 
-        Dim s As New Label
-        s.Text = My.Settings.db
-
         Try
             Dim wcn As WebClient
             Dim versionnumn As String
@@ -201,7 +194,6 @@ Public Class Form1
 
 
         Catch ex As Exception
-            s.Text = My.Settings.db
             MsgBox("Error! Please check your internet connection!", MsgBoxStyle.Exclamation)
         End Try
 
